@@ -89,7 +89,8 @@ Public Class FrmMainTests
         File.WriteAllText(Old, "<Task Version=""1.0""><InfoList><Name>a</Name></InfoList><InfoList /></Task>")
         Directory.CreateDirectory(Path.Combine(Folder, "sub"))
         Dim Current As String = Path.Combine(Folder, "sub", "current.xml")
-        File.WriteAllText(Current, "<Task Version=""1.6.1""><InfoList /></Task>")
+        Dim CurrentText As String = "<Task Version=""1.6.1""><InfoList /></Task>"
+        File.WriteAllText(Current, CurrentText)
         File.WriteAllText(Path.Combine(Folder, "broken.XML"), "<Task Version=""1.0"">")
         File.WriteAllText(Path.Combine(Folder, "notes.txt"), "<Task Version=""1.0"" />")
 
@@ -108,7 +109,7 @@ Public Class FrmMainTests
         Assert.That(Upgraded.SelectSingleNode("Task/@Version").Value, [Is].EqualTo("1.6.1"))
         Dim Added = Upgraded.SelectNodes("Task/InfoList").Cast(Of XmlNode)().Select(Function(Info) Info.SelectSingleNode("IfSaveDownPicAdd")?.InnerText)
         Assert.That(Added, [Is].EqualTo({"False", "False"}))
-        Assert.That(File.ReadAllText(Current), [Is].EqualTo("<Task Version=""1.6.1""><InfoList /></Task>"))
+        Assert.That(File.ReadAllText(Current), [Is].EqualTo(CurrentText))
     End Sub
 
     <Test>

@@ -29,7 +29,6 @@ Public Class FrmMain
                     Me.Show()
                 Case 3
                     Me.TxtBar.Text = Str1
-                    Me.Button1.Enabled = True
             End Select
         End If
     End Sub
@@ -53,8 +52,8 @@ Public Class FrmMain
 
     '开始升级
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Stays disabled until AddItem reports completion or a directory error, so a second scan
-        ' cannot reset the counters mid-run.
+        ' Stays disabled until AddItem reports completion, so a second scan cannot reset the
+        ' counters mid-run.
         Button1.Enabled = False
         TaskFilePath = FilePath.Text
         n = 0

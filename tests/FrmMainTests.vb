@@ -52,14 +52,20 @@ Public Class FrmMainTests
         Assert.That(Answered, "no dialog was shown")
     End Sub
 
-    ' Clicks 开始升级 and returns the status bar as it stood while 升级完成！ was open.
-    Private Function Upgrade() As String
-        Dim BarWhileBoxOpen As String = Nothing
+    ' Clicks 开始升级 and returns the status bar as it stood while 升级完成！ was open, and whether
+    ' 开始升级 came back on before that box was answered.
+    Private Function Upgrade() As (Bar As String, ButtonEnabledEarly As Boolean)
+        Dim Result As (Bar As String, ButtonEnabledEarly As Boolean) = (Nothing, False)
+        Dim Answered As Boolean = False
+        Dim Watch As EventHandler = Sub() If Form.Button1.Enabled AndAlso Not Answered Then Result.ButtonEnabledEarly = True
+        AddHandler Form.Button1.EnabledChanged, Watch
         AnswerDialog(Form.Button1, Sub(Box)
-                                       BarWhileBoxOpen = Form.TxtBar.Text
+                                       Result.Bar = Form.TxtBar.Text
                                        Box.Close()
+                                       Answered = True
                                    End Sub)
-        Return BarWhileBoxOpen
+        RemoveHandler Form.Button1.EnabledChanged, Watch
+        Return Result
     End Function
 
     <Test>
@@ -115,7 +121,9 @@ Public Class FrmMainTests
     <Test>
     Public Sub UnreadableFolderShowsTheError()
         Form.FilePath.Text = Path.Combine(Folder, "missing")
-        Assert.That(Upgrade(), [Is].EqualTo("读取任务文件目录失败！"))
+        Dim Outcome = Upgrade()
+        Assert.That(Outcome.Bar, [Is].EqualTo("读取任务文件目录失败！"))
+        Assert.That(Outcome.ButtonEnabledEarly, [Is].False, "开始升级 came back before the scan ended")
         Assert.That(Form.ListView1.Items.Count, [Is].EqualTo(0))
     End Sub
 End Class

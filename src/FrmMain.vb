@@ -76,7 +76,7 @@ Public Class FrmMain
     Private Sub ReadXml(ByVal fileName As String)
         Try
             Dim xmlDoc As New XmlDocument
-            Dim xmlVerion As String
+            Dim xmlVersion As String
             Dim xmlNode As XmlNode
             Dim i As Integer
             ' With no resolver, Load does not fetch external DTDs or entities that a task file
@@ -86,10 +86,10 @@ Public Class FrmMain
             ' Matches only a root element named Task; if it is absent, the next line throws and
             ' the file counts as failed.
             xmlNode = xmlDoc.SelectSingleNode("Task")
-            xmlVerion = xmlNode.Attributes("Version").InnerText
+            xmlVersion = xmlNode.Attributes("Version").InnerText
             ' Only exactly "1.0" is upgraded; every other version, including other 1.x values,
             ' counts as already current.
-            If xmlVerion = "1.0" Then
+            If xmlVersion = "1.0" Then
                 xmlNode.Attributes("Version").InnerText = "1.6.1"
                 Dim xmlList As XmlNodeList = xmlDoc.SelectNodes("Task/InfoList")
                 ' Each InfoList directly under Task gets one new setting; with no InfoList, only

@@ -3,9 +3,9 @@ Imports System.Xml
 
 Public Class FrmMain
     Private T As Thread     '查找任务子线程
-    Private n As Integer    '成功次数
-    Private m As Integer    '失败次数
-    Private j As Integer    '已是当前版本
+    Private SuccessCount As Integer    '成功次数
+    Private FailCount As Integer    '失败次数
+    Private CurrentCount As Integer    '已是当前版本
     Private TaskFilePath As String
 
     Public Delegate Sub AddItemCallback(ByVal StrType As Integer, ByVal Str1 As String, ByVal Str2 As String)
@@ -25,7 +25,7 @@ Public Class FrmMain
                 Case 2
                     MessageBox.Show("升级完成！", "完成", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Button1.Enabled = True
-                    Me.TxtBar.Text = "成功升级 " & n & " 个任务,失败 " & m & " 个任务,正常 " & j & " 个任务"
+                    Me.TxtBar.Text = "成功升级 " & SuccessCount & " 个任务,失败 " & FailCount & " 个任务,正常 " & CurrentCount & " 个任务"
                     Me.Show()
                 Case 3
                     Me.TxtBar.Text = Str1
@@ -56,9 +56,9 @@ Public Class FrmMain
         ' counters mid-run.
         Button1.Enabled = False
         TaskFilePath = FilePath.Text
-        n = 0
-        m = 0
-        j = 0
+        SuccessCount = 0
+        FailCount = 0
+        CurrentCount = 0
         T = New Thread(AddressOf Go)
         T.Name = "TaskUpdateT"
         ' Closing the form does not wait for the scan to finish.
@@ -102,14 +102,14 @@ Public Class FrmMain
                 Next
                 ' Overwrites the original file in place.
                 xmlDoc.Save(fileName)
-                n += 1
+                SuccessCount += 1
                 AddItem(1, fileName, "成功")
             Else
-                j += 1
+                CurrentCount += 1
                 AddItem(1, fileName, "正常")
             End If
         Catch ex As Exception
-            m += 1
+            FailCount += 1
             AddItem(1, fileName, "失败")
         End Try
     End Sub

@@ -115,19 +115,19 @@ Public Class FrmMain
     End Sub
 
     '遍历目录
-    Private Sub ListFiles(ByVal Patha As String, ByVal abc As Boolean)
+    Private Sub ListFiles(ByVal DirPath As String, ByVal SubFolders As Boolean)
         Try
-            Dim DirectoryInfoa As New System.IO.DirectoryInfo(Patha)
-            Dim Fileinfotxt As System.IO.FileInfo
-            For Each Fileinfotxt In DirectoryInfoa.GetFiles()
-                Dim Fileex As String = LCase("*" & System.IO.Path.GetExtension(Fileinfotxt.FullName))
+            Dim DirInfo As New System.IO.DirectoryInfo(DirPath)
+            Dim FileItem As System.IO.FileInfo
+            For Each FileItem In DirInfo.GetFiles()
+                Dim Fileex As String = LCase("*" & System.IO.Path.GetExtension(FileItem.FullName))
                 If Fileex = "*.xml" Then
-                    ReadXml(System.IO.Path.GetDirectoryName(Fileinfotxt.FullName) & "\" & Fileinfotxt.Name)
+                    ReadXml(System.IO.Path.GetDirectoryName(FileItem.FullName) & "\" & FileItem.Name)
                 End If
             Next
-            If abc = True Then
+            If SubFolders = True Then
                 Dim Filedir As System.IO.DirectoryInfo
-                For Each Filedir In DirectoryInfoa.GetDirectories
+                For Each Filedir In DirInfo.GetDirectories
                     ListFiles(Filedir.FullName, True)
                 Next
             End If

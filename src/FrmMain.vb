@@ -8,17 +8,16 @@ Public Class FrmMain
     Private CurrentCount As Integer    '已是当前版本
     Private TaskFilePath As String
 
-    Public Delegate Sub AddItemCallback(ByVal StrType As Integer, ByVal Str1 As String, ByVal Str2 As String)
-    Private Sub AddItem(ByVal StrType As Integer, ByVal Str1 As String, ByVal Str2 As String)
+    Public Delegate Sub AddItemCallback(ByVal ItemType As Integer, ByVal Str1 As String, ByVal Str2 As String)
+    Private Sub AddItem(ByVal ItemType As Integer, ByVal Str1 As String, ByVal Str2 As String)
         '查找任务线程控制UI调用方法
         If Me.ListView1.InvokeRequired = True Then
-            Dim a1 As AddItemCallback = AddressOf AddItem
             ' Invoke blocks the worker until the UI thread has run this, so rows and counters stay
             ' in scan order.
-            Me.Invoke(a1, New Object() {StrType, Str1, Str2})
+            Me.Invoke(New AddItemCallback(AddressOf AddItem), New Object() {ItemType, Str1, Str2})
         Else
             ' 1 adds a row (path, status), 2 reports the final totals, 3 shows a directory error.
-            Select Case StrType
+            Select Case ItemType
                 Case 1
                     Dim Lst As ListViewItem = Me.ListView1.Items.Add(Str1, 0)
                     Lst.SubItems.Add(Str2)
